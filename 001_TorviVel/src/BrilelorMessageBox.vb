@@ -1,0 +1,3 @@
+' Code half of this message dialog form; its designer half disposes its components.
+Public Class BrilelorMessageBox
+End Class

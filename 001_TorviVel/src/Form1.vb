@@ -1,0 +1,4 @@
+' Code half of Form1; its designer half disposes the form's components.
+Public Class Form1
+
+End Class

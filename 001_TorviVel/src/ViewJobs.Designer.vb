@@ -1,0 +1,35 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Class ViewJobs
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents GroupBox1 As Windows.Forms.GroupBox
+    Friend WithEvents lblCount As Windows.Forms.Label
+    Friend WithEvents cmdSearch As Windows.Forms.Button
+    Friend WithEvents cmdSelect As Windows.Forms.Button
+    Friend WithEvents cmdClose As Windows.Forms.Button
+    Friend WithEvents grdData As Windows.Forms.DataGridView
+    Friend WithEvents Label3 As Windows.Forms.Label
+    Friend WithEvents Label2 As Windows.Forms.Label
+    Friend WithEvents Label1 As Windows.Forms.Label
+    Friend WithEvents txtJobNo As Windows.Forms.TextBox
+    Friend WithEvents txtCustomerName As Windows.Forms.TextBox
+    Friend WithEvents txtJobName As Windows.Forms.TextBox
+    Friend WithEvents JobNoNumeric As DataGridViewTextBoxColumn
+    Friend WithEvents JobName As DataGridViewTextBoxColumn
+    Friend WithEvents CustomerName As DataGridViewTextBoxColumn
+    Friend WithEvents JobStatus As DataGridViewTextBoxColumn
+End Class

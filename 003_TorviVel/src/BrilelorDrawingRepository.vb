@@ -1,0 +1,78 @@
+Imports Inventor
+
+''' <summary>
+''' Keeps the job and drawing fields of PublicProperties in step with the user defined iProperties
+''' of CurrentDocument.
+''' </summary>
+Public Class BrilelorDrawingRepository
+    Public Function LoadData() As Boolean
+        Try
+            'Read Job data
+            Dim jobIdText = CurrentDocument.PropertySets.GetProperty(CustomFieldCategory, JobIdProperty, "0")
+            ' GetProperty adds a missing property and returns "0", so this branch runs only when
+            ' the stored text is empty.
+            If String.IsNullOrEmpty(jobIdText) Then
+                CurrentDocument.PropertySets.AddProperty(CustomFieldCategory, JobIdProperty, "0")
+                JobId = 0
+            Else
+                ' CInt throws on non-numeric text, which jumps to Catch and leaves every later
+                ' field unread.
+                JobId = CInt(jobIdText)
+            End If
+
+            ' The stored job number must be numeric text, or loading stops here.
+            JobNo = CInt(CurrentDocument.PropertySets.GetProperty(CustomFieldCategory, JobNoProperty, "0"))
+            If String.IsNullOrEmpty(CStr(JobNo)) Then CurrentDocument.PropertySets.AddProperty(CustomFieldCategory, JobNoProperty, "0")
+
+            JobName = CurrentDocument.PropertySets.GetProperty(CustomFieldCategory, JobNameProperty, "[No Job Set]")
+            If String.IsNullOrEmpty(JobName) Then CurrentDocument.PropertySets.AddProperty(CustomFieldCategory, JobNameProperty, "[No Job Set]")
+
+            'Read Drawing data
+            Dim drawingIdText = CurrentDocument.PropertySets.GetProperty(CustomFieldCategory, DrawingIdProperty, "0")
+            If String.IsNullOrEmpty(drawingIdText) Then
+                CurrentDocument.PropertySets.AddProperty(CustomFieldCategory, DrawingIdProperty, "0")
+                DrawingId = 0
+            Else
+                DrawingId = CInt(drawingIdText)
+            End If
+
+            DrawingNo = CurrentDocument.PropertySets.GetProperty(CustomFieldCategory, DrawingNoProperty, "0")
+            If String.IsNullOrEmpty(DrawingNo) Then CurrentDocument.PropertySets.AddProperty(CustomFieldCategory, DrawingNoProperty, "0")
+
+            DrawingName = CurrentDocument.PropertySets.GetProperty(CustomFieldCategory, DrawingNameProperty, "[No Drawing Set]")
+            If String.IsNullOrEmpty(DrawingName) Then CurrentDocument.PropertySets.AddProperty(CustomFieldCategory, DrawingNameProperty, "[No Drawing Set]")
+
+        Catch ex As Exception
+            ' Fields read before the failure keep their new values, and the rest keep their old
+            ' ones.
+            MessageBox.Show(ex.Message, "Error retrieving Inventor Property Set", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Writes all six fields back and saves the document. Item looks each property up by name, so
+    ''' LoadData should run first to add missing ones.
+    ''' </summary>
+    Public Function SaveData() As Boolean
+        Try
+            'Write Job data
+            Dim cpCustom As PropertySet = CurrentDocument.PropertySets.Item(CustomFieldCategory)
+            If cpCustom IsNot Nothing Then
+                With cpCustom
+                    .Item(JobIdProperty).Value = JobId
+                    .Item(JobNoProperty).Value = JobNo
+                    .Item(JobNameProperty).Value = JobName
+                    .Item(DrawingIdProperty).Value = DrawingId
+                    .Item(DrawingNoProperty).Value = DrawingNo
+                    .Item(DrawingNameProperty).Value = DrawingName
+                End With
+
+                ' Save is reached only after all six assignments succeed, so a failed write leaves
+                ' the document unsaved.
+                CurrentDocument.Save()
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Error retrieving Inventor Property Set", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Function
+End Class
