@@ -7,8 +7,9 @@ Public Class EditDrawing
     Public Async Function FillData(id As Integer, jobNo As Integer, dwgName As String, dwgNo As String, filePath As String) As Task
         txtDrawingName.Text = dwgName
         txtDrawingNo.Text = dwgNo
-        Dim dwg = Await AddinClient.GetDrawingById(AddinGlobal.LSession, id)
-        Dim job = Await AddinClient.SearchJob(AddinGlobal.LSession, jobNo)
+        Dim repo As New DataRepository
+        Dim dwg = Await repo.GetDrawingAsync(id)
+        Dim job = Await repo.GetJobAsync(jobNo)
         ' Ties the fetched drawing to the job found by number.
         dwg.JobId = job.Id
 

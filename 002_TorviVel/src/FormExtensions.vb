@@ -2,7 +2,7 @@
 ' cursor, and showing a record count.
 Imports System.Windows.Forms
 
-Public Module FormExtensions
+Friend Module FormExtensions
 
     ''' <summary>
     ''' DialogResult is set before Close so a ShowDialog caller reads Yes.

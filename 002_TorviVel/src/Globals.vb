@@ -34,6 +34,18 @@ Public Module Globals
 
     End Function
 
+    Public Enum BrilelorMsgBoxStyle
+        Information
+        Exclamation
+    End Enum
+
+    ''' <summary>
+    ''' Shows a message with the add-in's title and the icon that the style names.
+    ''' </summary>
+    Public Sub ShowMessage(text As String, Optional style As BrilelorMsgBoxStyle = BrilelorMsgBoxStyle.Information)
+        MessageBox.Show(text, "BRILELOR", MessageBoxButtons.OK, If(style = BrilelorMsgBoxStyle.Exclamation, MessageBoxIcon.Exclamation, MessageBoxIcon.Information))
+    End Sub
+
     Public Class WindowWrapper
         Implements System.Windows.Forms.IWin32Window
         Private _handle As IntPtr

@@ -6,7 +6,7 @@
 Imports System.Runtime.CompilerServices
 Imports Inventor
 
-Public Module PropertySetExtensions
+Friend Module PropertySetExtensions
     ' Property Sets
     Public Const CustomFieldCategory As String = "User Defined Properties"
     Public Const DesignTrackingCategory As String = "Design Tracking Properties"

@@ -33,21 +33,27 @@ Public Class ViewDrawingSummary
         grdData.Rows.Clear()
         Me.lblCount.Text = ""
 
-        Me.lblJob.Text = Me.SelectedJob.JobNo
+        Me.lblJob.Text = Me.SelectedJob.JobNoNumeric
         ' For a drawing named A-100 at revision 3 this reads "A-100 (Rev:3 / " followed by its
         ' modified date and a closing bracket.
         Me.lblDrawing.Text = String.Format("{0} (Rev:{1} / {2})",
                                            Me.SelectedDrawing.DrawingName,
-                                           Me.SelectedDrawing.RevNo,
-                                           Me.SelectedDrawing.DateModifiedOn)
+                                           Me.SelectedDrawing.Revision,
+                                           Me.SelectedDrawing.Updated)
 
-        Await Me.LoadGridData(Me.SelectedDrawing.Guid)
+        Await Me.LoadGridData(Me.SelectedDrawing.Id)
 
         ' The count is read from the grid after loading, so it matches the rows on screen; 12 rows
         ' give "Parts Count : 12".
         Me.lblCount.Text = String.Format("Parts Count : {0}", grdData.Rows.Count)
         Return Result
 
+    End Function
+    ''' <summary>
+    ''' Run when Inventor resets its ribbon: reloads the chosen job and drawing.
+    ''' </summary>
+    Public Async Function AddEditDrawing(context As Inventor.NameValueMap) As Task(Of Boolean)
+        Return Await FillData()
     End Function
     Private Async Function LoadGridData(DrawingGuid As String) As Task
         Dim Rp As New BomRepository
@@ -67,7 +73,7 @@ Public Class ViewDrawingSummary
 
         Dim FrmSelect As New ViewDrawings
 
-        Await FrmSelect.FillData(Me.SelectedJob.JobNo)
+        Await FrmSelect.FillData(Me.SelectedJob.JobNoNumeric, DrawingPath)
         FrmSelect.ShowDialog(Me)
 
         ' Closing the picker without a choice clears the whole view, the job included, not just
@@ -84,7 +90,7 @@ Public Class ViewDrawingSummary
             Exit Sub
         End If
 
-        Me.SelectedDrawing = FrmSelect.SelectedDrawing
+        Me.SelectedDrawing = Await New DataRepository().GetDrawingAsync(FrmSelect.SelectedDrawing.Id)
 
         Await Me.FillData()
 
@@ -110,7 +116,7 @@ Public Class ViewDrawingSummary
             ShowMessage("No data to export", BrilelorMsgBoxStyle.Exclamation)
             Exit Sub
         End If
-        Await rp.ExportBomToExcel(Me.grdData, Me.SelectedJob.JobNo)
+        Await rp.ExportBomToExcel(Me.grdData, Me.SelectedJob.JobNoNumeric)
         rp = Nothing
 
     End Sub

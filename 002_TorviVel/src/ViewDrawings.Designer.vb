@@ -16,6 +16,80 @@ Partial Class ViewDrawings
 
     Private components As System.ComponentModel.IContainer
 
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.grdData = New System.Windows.Forms.DataGridView()
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.lblCount = New System.Windows.Forms.Label()
+        Me.cmdSearch = New System.Windows.Forms.Button()
+        Me.cmdAddDrawing = New System.Windows.Forms.Button()
+        Me.cmdEditDrawing = New System.Windows.Forms.Button()
+        Me.cmdSelectDrawing = New System.Windows.Forms.Button()
+        Me.cmdClose = New System.Windows.Forms.Button()
+        Me.JobNoNumeric = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.DrawingNo = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.JobName = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblCount, Me.cmdSearch, Me.cmdAddDrawing, Me.cmdEditDrawing, Me.cmdSelectDrawing, Me.cmdClose})
+        Me.GroupBox1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.GroupBox1.Size = New System.Drawing.Size(684, 51)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.lblCount.AutoSize = True
+        Me.lblCount.Location = New System.Drawing.Point(10, 24)
+        Me.lblCount.Name = "lblCount"
+        Me.lblCount.Text = "0"
+        Me.cmdSearch.Location = New System.Drawing.Point(120, 19)
+        Me.cmdSearch.Name = "cmdSearch"
+        Me.cmdSearch.Size = New System.Drawing.Size(100, 23)
+        Me.cmdSearch.Text = "Search"
+        Me.cmdAddDrawing.Location = New System.Drawing.Point(230, 19)
+        Me.cmdAddDrawing.Name = "cmdAddDrawing"
+        Me.cmdAddDrawing.Size = New System.Drawing.Size(100, 23)
+        Me.cmdAddDrawing.Text = "Add Drawing"
+        Me.cmdEditDrawing.Location = New System.Drawing.Point(340, 19)
+        Me.cmdEditDrawing.Name = "cmdEditDrawing"
+        Me.cmdEditDrawing.Size = New System.Drawing.Size(100, 23)
+        Me.cmdEditDrawing.Text = "Edit Drawing"
+        Me.cmdSelectDrawing.Location = New System.Drawing.Point(450, 19)
+        Me.cmdSelectDrawing.Name = "cmdSelectDrawing"
+        Me.cmdSelectDrawing.Size = New System.Drawing.Size(100, 23)
+        Me.cmdSelectDrawing.Text = "Select"
+        Me.cmdClose.Location = New System.Drawing.Point(560, 19)
+        Me.cmdClose.Name = "cmdClose"
+        Me.cmdClose.Size = New System.Drawing.Size(100, 23)
+        Me.cmdClose.Text = "Close"
+        '
+        'grdData
+        '
+        Me.JobNoNumeric.DataPropertyName = "JobNo"
+        Me.JobNoNumeric.HeaderText = "Job No"
+        Me.JobNoNumeric.Name = "JobNoNumeric"
+        Me.DrawingNo.DataPropertyName = "DrawingNo"
+        Me.DrawingNo.HeaderText = "Drawing No"
+        Me.DrawingNo.Name = "DrawingNo"
+        Me.JobName.DataPropertyName = "DrawingName"
+        Me.JobName.HeaderText = "Drawing Name"
+        Me.JobName.Name = "JobName"
+        Me.JobName.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.grdData.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.JobNoNumeric, Me.DrawingNo, Me.JobName})
+        Me.grdData.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.grdData.Name = "grdData"
+        Me.grdData.ReadOnly = True
+        Me.grdData.AllowUserToAddRows = False
+        Me.grdData.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        '
+        'ViewDrawings
+        '
+        Me.ClientSize = New System.Drawing.Size(684, 361)
+        Me.Controls.Add(Me.grdData)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Name = "ViewDrawings"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "Select Drawing"
+    End Sub
+
     Friend WithEvents grdData As DataGridView
     Friend WithEvents GroupBox1 As GroupBox
     Friend WithEvents lblCount As Label

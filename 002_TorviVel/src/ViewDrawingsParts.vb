@@ -7,8 +7,8 @@ Public Class ViewDrawingsParts
     Public IsBusy As Boolean
     Public Async Function FillData(jobNo As Integer) As Task
         Me.UseWaitCursor = True
-        Dim DrawingsQuery As New BomQueries
-        Dim Drawings = Await DrawingsQuery.GetJobDrawingList(jobNo)
+        Dim DrawingsQuery As New DataRepository
+        Dim Drawings = Await DrawingsQuery.SearchDrawingsAsync(jobNo)
 
         For Each d In Drawings
             Me.cboDrawing.Items.Add(d)

@@ -55,9 +55,10 @@ Public Class BomRepository
             If String.IsNullOrEmpty(drawingno) Then _doc.PropertySets.AddProperty("User Defined Properties", "DbDrawingNo", "")
             DrawingName = _doc.PropertySets.GetProperty("User Defined Properties", "DbDrawingName", String.Empty)
             JobId = CType(job, Integer)
-            JobNo = CType(jobno, Integer)
-            DrawingId = CType(drawingid, Integer)
-            DrawingNo = drawingno
+            ' The locals jobno, drawingid and drawingno hide these fields, so the fields need Me.
+            Me.JobNo = CType(jobno, Integer)
+            Me.DrawingId = CType(drawingid, Integer)
+            Me.DrawingNo = drawingno
             'verfiy current job/drw
             If JobId = 0 Then Return False
             If JobNo = 0 Then Return False

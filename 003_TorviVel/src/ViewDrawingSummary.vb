@@ -53,7 +53,7 @@ Public Class ViewDrawingSummary
     Private Async Sub GetDocInstance()
         Try
             CursorWait()
-            Dim app = g_inventorApplication
+            Dim app = StandardAddInServer.g_inventorApplication
             If app Is Nothing Then
                 Throw New Exception("Cannot access the Inventor Session")
             End If
@@ -130,6 +130,7 @@ Public Class ViewDrawingSummary
                 JobId = job.Id
                 JobNo = job.JobNoNumeric
                 JobName = job.JobName
+                .SaveData()
             End With
             Await FillData()
 
@@ -143,6 +144,7 @@ Public Class ViewDrawingSummary
             Exit Sub
         End If
         Dim view As New ViewDrawings()
+        view.EditDrawingForm = Function() New EditDrawing
         ' The list is filled before Show, so the picker opens already populated.
         Await view.FillData(JobNo, DrawingPath)
         AddHandler view.FormClosed, AddressOf ViewDrawingsFormClosed
@@ -162,6 +164,7 @@ Public Class ViewDrawingSummary
                 DrawingNo = view.SelectedDrawing.DrawingNo
                 DrawingName = view.SelectedDrawing.DrawingName
             End With
+            _dwgRepo.SaveData()
             Await FillData()
         End If
     End Sub

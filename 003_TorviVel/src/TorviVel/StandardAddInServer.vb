@@ -91,12 +91,14 @@ Public Class StandardAddInServer
             selectJobButton = g_inventorApplication.CommandManager.ControlDefinitions.AddButtonDefinition("Select Job", "Quaderel:cmdJobDetails", CommandTypesEnum.kQueryOnlyCmdType, "{d35214ea-fcd9-4b6c-bf24-04e8ce8c1343}", "Select a specific Job for the Active Inventor Document", "Select a specific Job for the Active Inventor Document", g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select48.ico", 0, 0), g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select32.ico", 0, 0))
             ' Passing True asks the panel to show this button with its large icon.
             panel.CommandControls.AddButton(selectJobButton, True)
+            _selectJobButton = selectJobButton
 
             Dim getDrawingButton As ControlDefinition
             ' Built the same way as Select Job and with the same two icons; only the display name,
             ' internal name, client GUID and texts differ.
             getDrawingButton = g_inventorApplication.CommandManager.ControlDefinitions.AddButtonDefinition("Select Drawing", "Quaderel:cmdSelectDrawing", CommandTypesEnum.kQueryOnlyCmdType, "{ef1f6ad1-0a8d-47ed-92a8-8f54a26f452d}", "Select a specific Drawing for the Active Inventor Document", "Select a specific Drawing for the Active Inventor Document", g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select48.ico", 0, 0), g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select32.ico", 0, 0))
             panel.CommandControls.AddButton(getDrawingButton, True)
+            _getDrawingButton = getDrawingButton
         End If
 
     End Sub
@@ -146,6 +148,16 @@ Public Class StandardAddInServer
 #Region "User interface definition"
 
     Private WithEvents _selectJobButton As ButtonDefinition
+    Private WithEvents _getDrawingButton As ButtonDefinition
+
+    ''' <summary>
+    ''' Both buttons open the drawing summary of the active document with its stored job and drawing.
+    ''' </summary>
+    Private Async Sub OpenDrawingSummary(Context As NameValueMap) Handles _selectJobButton.OnExecute, _getDrawingButton.OnExecute
+        Dim summary As New ViewDrawingSummary()
+        summary.Show()
+        Await summary.FillData()
+    End Sub
     ' Event handler for the user-interface events.
 
     Private Sub m_uiEvents_OnResetRibbonInterface(Context As NameValueMap) Handles m_uiEvents.OnResetRibbonInterface
@@ -193,10 +205,12 @@ Public Class StandardAddInServer
             Dim selectJobButton As ControlDefinition
             selectJobButton = g_inventorApplication.CommandManager.ControlDefinitions.AddButtonDefinition("Select Job", "Quaderel:cmdJobDetails", CommandTypesEnum.kQueryOnlyCmdType, "{d35214ea-fcd9-4b6c-bf24-04e8ce8c1343}", "Select a specific Job for the Active Inventor Document", "Select a specific Job for the Active Inventor Document", g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select48.ico", 0, 0), g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select32.ico", 0, 0))
             panel.CommandControls.AddButton(selectJobButton, True)
+            _selectJobButton = selectJobButton
 
             Dim getDrawingButton As ControlDefinition
             getDrawingButton = g_inventorApplication.CommandManager.ControlDefinitions.AddButtonDefinition("Select Drawing", "Quaderel:cmdSelectDrawing", CommandTypesEnum.kQueryOnlyCmdType, "{ef1f6ad1-0a8d-47ed-92a8-8f54a26f452d}", "Select a specific Drawing for the Active Inventor Document", "Select a specific Drawing for the Active Inventor Document", g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select48.ico", 0, 0), g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select32.ico", 0, 0))
             panel.CommandControls.AddButton(getDrawingButton, True)
+            _getDrawingButton = getDrawingButton
         End If
 
     End Sub
