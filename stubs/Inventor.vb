@@ -53,13 +53,20 @@ Namespace Inventor
     End Class
 
     Public Class UserInterfaceManager
-        Public ReadOnly Property UserInterfaceEvents As New UserInterfaceEvents
         Public ReadOnly Property Ribbons As New Ribbons
+        Public ReadOnly Property UserInterfaceEvents As New UserInterfaceEvents With {.Ribbons = Ribbons}
     End Class
 
     Public Class UserInterfaceEvents
+        Friend Ribbons As Ribbons
         Public Event OnResetRibbonInterface(Context As NameValueMap)
+        ''' <summary>
+        ''' Resets the ribbons as Inventor does: the add-ins' tabs are gone, their button definitions stay.
+        ''' </summary>
         Public Sub ResetRibbonInterface()
+            For Each ribbon As Ribbon In Ribbons
+                ribbon.RibbonTabs.Clear()
+            Next
             RaiseEvent OnResetRibbonInterface(New NameValueMap)
         End Sub
     End Class
@@ -87,6 +94,9 @@ Namespace Inventor
             List.Add(value)
             Return value
         End Function
+        Friend Sub Clear()
+            List.Clear()
+        End Sub
     End Class
 
     Public Class Ribbons
@@ -143,7 +153,11 @@ Namespace Inventor
 
     Public Class ControlDefinitions
         Inherits Items(Of ControlDefinition)
+        ''' <summary>
+        ''' An internal name that is already defined throws, as in Inventor.
+        ''' </summary>
         Public Function AddButtonDefinition(displayName As String, internalName As String, classification As CommandTypesEnum, clientId As String, descriptionText As String, toolTipText As String, Optional standardIcon As Object = Nothing, Optional largeIcon As Object = Nothing) As ButtonDefinition
+            If List.Any(Function(d) d.InternalName = internalName) Then Throw New ArgumentException("The control definition " & internalName & " already exists")
             Return Added(New ButtonDefinition With {.DisplayName = displayName, .InternalName = internalName, .DescriptionText = descriptionText})
         End Function
     End Class

@@ -24,7 +24,12 @@ Row|2|2550 mm|Part
 RowProperty|Design Tracking Properties|Part Number|PIPE-50
 Row|3|1|Part
 RowProperty|Design Tracking Properties|Part Number|VALVE-1
-Row|3.1|2|Virtual
+Row|3.1|1|Part
+RowProperty|Design Tracking Properties|Part Number|ACTUATOR
+RowProperty|User Defined Properties|TAG|T-31
+Row|3.1.1|1|Part
+RowProperty|Design Tracking Properties|Part Number|MOTOR
+Row|3.2|2|Virtual
 RowProperty|Design Tracking Properties|Part Number|GASKET
 "
 
@@ -48,6 +53,7 @@ RowProperty|Design Tracking Properties|Part Number|GASKET
         Run("Select Job opens the summary; a picked job is shown and stored", AddressOf SelectJobStoresJob)
         Run("Select Drawing shows the stored job; a drawing is added, renamed and picked", AddressOf SelectDrawingAddsEditsPicks)
         Run("Export BOM writes the parts, then marks them *EDIT*", AddressOf ExportBomWritesParts)
+        Run("The summary reads a document with an empty job number; loads and saves report success", AddressOf EmptyJobNoStillLoads)
         Run("Export BOM refuses zero quantities, other units and a document with no job", AddressOf ExportBomRefuses)
         Run("Deactivate releases the application", AddressOf DeactivateReleases)
 
@@ -100,6 +106,20 @@ RowProperty|Design Tracking Properties|Part Number|GASKET
         Dim doc = File.ReadAllText(_docPath)
         Check("job stored on the document", doc.Contains("|DbJobId|2") AndAlso doc.Contains("|DbJobNo|5002") AndAlso doc.Contains("|DbJobName|Boiler room"))
         summary.Close()
+
+        ' Shown as a modal dialog, the job list stays open while its search runs and returns the pick.
+        Dim modal = CType(Activator.CreateInstance(AddInType("ViewJobs")), Form)
+        Dim pick As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler pick.Tick, Sub()
+                                  If CType(Ctl(modal, "grdData"), DataGridView).Rows.Count = 2 Then pick.Stop() : Ctl(modal, "cmdSelect").PerformClick()
+                              End Sub
+        _onForm("ViewJobs") = Sub(f)
+                                  Ctl(f, "cmdSearch").PerformClick()
+                                  pick.Start()
+                              End Sub
+        Check("a modal job list stays open after Search", modal.ShowDialog() = DialogResult.Yes)
+        _onForm.Remove("ViewJobs")
+        pick.Dispose()
     End Sub
 
     Private Sub SelectDrawingAddsEditsPicks()
@@ -129,14 +149,37 @@ RowProperty|Design Tracking Properties|Part Number|GASKET
         Dim drawingId = New DataRepository().SearchDrawings(5002).Single().Id
         ExportBom(summary)
         Dim parts = New DataRepository().SearchParts(5002, drawingId)
-        Check("export complete", _messages.Last() = "Bom Export Complete" AndAlso Ctl(summary, "lblCount").Text = "Count: 7")
+        Check("export complete", _messages.Last() = "Bom Export Complete" AndAlso Ctl(summary, "lblCount").Text = "Count: 9")
         Dim lengths = parts.Where(Function(p) p.Handle.Contains("~2~")).ToList()
-        Check("one part per item, 2550 mm as 2.6 m", parts.Count = 7 AndAlso parts.All(Function(p) p.Status = "*ADD*") AndAlso
+        Check("one part per item, 2550 mm as 2.6 m", parts.Count = 9 AndAlso parts.All(Function(p) p.Status = "*ADD*") AndAlso
               parts.Where(Function(p) p.Handle.EndsWith("~1~3")).Count() = 1 AndAlso lengths.Count = 1 AndAlso lengths(0).ItemQty = 2.6D AndAlso lengths(0).Handle.EndsWith("~2~2.6"))
-        Check("child rows carry the parent's part number", parts.Where(Function(p) p.Handle.Contains("~3.1~") AndAlso p.PartsTitle = "VALVE-1").Count() = 2)
+        Dim parents = String.Join(",", From p In parts Where p.Handle.Contains("~3.") Select p.Handle.Split("~"c)(1) & "=" & p.PartsTitle)
+        Check("child rows carry their parent's part number", parents = "3.1.1=ACTUATOR,3.1=VALVE-1,3.2=VALVE-1,3.2=VALVE-1")
+        Check("a virtual row takes no tag from the row before", CLng(Scalar("SELECT COUNT(*) FROM Parts WHERE TagNo = 'T-31'")) = 1)
         ExportBom(summary)
         parts = New DataRepository().SearchParts(5002, drawingId)
-        Check("second export edits", parts.Count = 7 AndAlso parts.All(Function(p) p.Status = "*EDIT*"))
+        Check("second export edits", parts.Count = 9 AndAlso parts.All(Function(p) p.Status = "*EDIT*"))
+        summary.Close()
+        OpenDocument("")
+        Dim other = CType(Activator.CreateInstance(AddInType("ViewDrawingSummary")), Form)
+        WaitFor(Function() CType(Ctl(other, "grdData"), DataGridView).DataSource IsNot Nothing)
+        Check("the summary of a document with no job lists no parts", Ctl(other, "lblCount").Text = "Count: 0")
+        other.Dispose()
+    End Sub
+
+    Private Sub EmptyJobNoStillLoads()
+        Dim drawing = New DataRepository().SearchDrawings(5002).Single()
+        OpenDocument($"Property|User Defined Properties|DbJobId|2
+Property|User Defined Properties|DbJobNo|
+Property|User Defined Properties|DbDrawingId|{drawing.Id}
+Property|User Defined Properties|DbDrawingNo|D-100
+Property|User Defined Properties|DbDrawingName|Pump skid B
+")
+        Dim count = _messages.Count
+        Dim summary = ClickRibbon("Select Drawing")
+        Check("the drawing is read", Not _messages.Skip(count).Contains("Error retrieving Inventor Property Set") AndAlso Ctl(summary, "lblDrawing").Text = "Drawing: D-100 - Pump skid B")
+        Dim repo = Activator.CreateInstance(AddInType("BrilelorDrawingRepository"))
+        Check("load and save report success", repo.LoadData() AndAlso repo.SaveData())
         summary.Close()
     End Sub
 
@@ -170,6 +213,18 @@ Property|User Defined Properties|DbDrawingId|77
         _addIn = CreateObject("TorviVel.StandardAddInServer")
         CType(_addIn, Inventor.ApplicationAddInServer).Activate(New Inventor.ApplicationAddInSite(_app), True)
     End Sub
+
+    ' A class of the add-in itself; 002 holds classes of the same names.
+    Private Function AddInType(name As String) As Type
+        Return _addIn.GetType().Assembly.GetType("TorviVel." & name, True)
+    End Function
+
+    Private Function Scalar(sql As String) As Object
+        Using connection As New Microsoft.Data.Sqlite.SqliteConnection("Data Source=BRILELOR.db")
+            connection.Open()
+            Return New Microsoft.Data.Sqlite.SqliteCommand(sql, connection).ExecuteScalar()
+        End Using
+    End Function
 
     Private Function Buttons() As IEnumerable(Of Inventor.ButtonDefinition)
         Return From t As Inventor.RibbonTab In _app.UserInterfaceManager.Ribbons(1).RibbonTabs

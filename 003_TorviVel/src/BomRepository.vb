@@ -100,6 +100,7 @@ Public Class BomRepository
                 Dim flangeFace As String
                 Dim jobCosting As String
                 If TypeOf docDef Is VirtualComponentDefinition Then
+                    tagNo = String.Empty
                     rating = String.Empty
                     dn = String.Empty
                     sn = String.Empty
@@ -133,11 +134,14 @@ Public Class BomRepository
                     Dim child = row.GetChildRows
                     If (child IsNot Nothing) Then
                         ' While _iso is set, child rows record the parent's part number as
-                        ' _childPartNo. Top-level rows use their own.
+                        ' _childPartNo. Top-level rows use their own. Both are put back after the
+                        ' child rows, so this row and its siblings keep their own parent's number.
+                        Dim parentIso = _iso, parentPartNo = _childPartNo
                         _iso = True
                         _childPartNo = partno
-                        Await ProcessBom(child)
-                        _iso = False
+                        If Not Await ProcessBom(child) Then Return False
+                        _iso = parentIso
+                        _childPartNo = parentPartNo
                     End If
 
                 End If

@@ -20,9 +20,14 @@ Public Class BrilelorDrawingRepository
                 JobId = CInt(jobIdText)
             End If
 
-            ' The stored job number must be numeric text, or loading stops here.
-            JobNo = CInt(CurrentDocument.PropertySets.GetProperty(CustomFieldCategory, JobNoProperty, "0"))
-            If String.IsNullOrEmpty(CStr(JobNo)) Then CurrentDocument.PropertySets.AddProperty(CustomFieldCategory, JobNoProperty, "0")
+            ' An empty job number is read as 0; other text must be numeric, or loading stops here.
+            Dim jobNoText = CurrentDocument.PropertySets.GetProperty(CustomFieldCategory, JobNoProperty, "0")
+            If String.IsNullOrEmpty(jobNoText) Then
+                CurrentDocument.PropertySets.AddProperty(CustomFieldCategory, JobNoProperty, "0")
+                JobNo = 0
+            Else
+                JobNo = CInt(jobNoText)
+            End If
 
             JobName = CurrentDocument.PropertySets.GetProperty(CustomFieldCategory, JobNameProperty, "[No Job Set]")
             If String.IsNullOrEmpty(JobName) Then CurrentDocument.PropertySets.AddProperty(CustomFieldCategory, JobNameProperty, "[No Job Set]")
@@ -41,12 +46,14 @@ Public Class BrilelorDrawingRepository
 
             DrawingName = CurrentDocument.PropertySets.GetProperty(CustomFieldCategory, DrawingNameProperty, "[No Drawing Set]")
             If String.IsNullOrEmpty(DrawingName) Then CurrentDocument.PropertySets.AddProperty(CustomFieldCategory, DrawingNameProperty, "[No Drawing Set]")
+            Return True
 
         Catch ex As Exception
             ' Fields read before the failure keep their new values, and the rest keep their old
             ' ones.
             MessageBox.Show(ex.Message, "Error retrieving Inventor Property Set", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
+        Return False
     End Function
 
     ''' <summary>
@@ -70,9 +77,11 @@ Public Class BrilelorDrawingRepository
                 ' Save is reached only after all six assignments succeed, so a failed write leaves
                 ' the document unsaved.
                 CurrentDocument.Save()
+                Return True
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error retrieving Inventor Property Set", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
+        Return False
     End Function
 End Class

@@ -11,10 +11,9 @@ Public Class ViewDrawingSummary
         ' This call is required by the designer.
         InitializeComponent()
         ' Add any initialization after the InitializeComponent() call.
-        GetDocInstance()
         _dwgRepo = New BrilelorDrawingRepository()
-        _dwgRepo.LoadData()
-        Text = "Path: "
+        GetDocInstance()
+        Text = "Path: " & DrawingPath
     End Sub
 
     Private Sub cmdClose_Click(sender As Object, e As EventArgs) Handles cmdClose.Click
@@ -64,8 +63,9 @@ Public Class ViewDrawingSummary
             DrawingPath = CurrentDocument.FullFileName
             DrawingName = CurrentDocument.DisplayName
             Debug.WriteLine(DrawingPath)
-            ' Uses whatever JobNo and DrawingId hold when the form opens, before any job or
-            ' drawing is picked here.
+            ' Uses the JobNo and DrawingId stored on the document, before any job or drawing is
+            ' picked here.
+            _dwgRepo.LoadData()
             Await FillParts()
         Catch appEx As Exception
             CursorDefault()
@@ -180,7 +180,11 @@ Public Class ViewDrawingSummary
             If r.BomView IsNot Nothing Then
                 If r.BomView.BOMRows IsNot Nothing Then
                     If Await r.ProcessBom(r.BomView.BOMRows) Then
-                        Await FillParts()
+                        Try
+                            Await FillParts()
+                        Catch ex As Exception
+                            MessageBox.Show(ex.Message, "Error Filling Parts", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        End Try
                         MessageBox.Show("Bom Export Complete", "Bom Export Complete")
                     End If
                 End If

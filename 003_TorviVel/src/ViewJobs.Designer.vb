@@ -128,7 +128,7 @@ Partial Class ViewJobs
         'cmdSearch
         '
         Me.cmdSearch.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.cmdSearch.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.cmdSearch.DialogResult = System.Windows.Forms.DialogResult.None
         Me.cmdSearch.Location = New System.Drawing.Point(868, 19)
         Me.cmdSearch.Name = "cmdSearch"
         Me.cmdSearch.Size = New System.Drawing.Size(75, 23)

@@ -43,6 +43,9 @@ Public Class ViewJobs
 
     Private Async Function SearchJobs() As Task
 
+        ' A search started while another runs is ignored, so older results cannot replace newer ones.
+        If Me.IsBusy Then Exit Function
+
         Try
 
             ' Set before the await so FormClosing refuses to close while results are pending;

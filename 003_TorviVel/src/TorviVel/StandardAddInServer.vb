@@ -112,9 +112,9 @@ Public Class StandardAddInServer
         m_uiEvents = Nothing
 
         ' Runs after both fields are cleared, so the COM wrappers they held are unreferenced and
-        ' the collection can reclaim them.
-        GC.WaitForPendingFinalizers()
+        ' the collection can reclaim them; it then waits until their finalizers have run.
         GC.Collect()
+        GC.WaitForPendingFinalizers()
 
     End Sub
 
@@ -202,13 +202,15 @@ Public Class StandardAddInServer
             Dim panel As RibbonPanel
             panel = tabBRILELOR.RibbonPanels.Add("BRILELOR", "BRILELOR", $"Custom BRILELOR", False)
 
+            ' A reset removes the tab but keeps the button definitions made before it, and adding a
+            ' definition whose internal name exists throws, so those definitions are reused.
             Dim selectJobButton As ControlDefinition
-            selectJobButton = g_inventorApplication.CommandManager.ControlDefinitions.AddButtonDefinition("Select Job", "Quaderel:cmdJobDetails", CommandTypesEnum.kQueryOnlyCmdType, "{d35214ea-fcd9-4b6c-bf24-04e8ce8c1343}", "Select a specific Job for the Active Inventor Document", "Select a specific Job for the Active Inventor Document", g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select48.ico", 0, 0), g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select32.ico", 0, 0))
+            selectJobButton = If(_selectJobButton, g_inventorApplication.CommandManager.ControlDefinitions.AddButtonDefinition("Select Job", "Quaderel:cmdJobDetails", CommandTypesEnum.kQueryOnlyCmdType, "{d35214ea-fcd9-4b6c-bf24-04e8ce8c1343}", "Select a specific Job for the Active Inventor Document", "Select a specific Job for the Active Inventor Document", g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select48.ico", 0, 0), g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select32.ico", 0, 0)))
             panel.CommandControls.AddButton(selectJobButton, True)
             _selectJobButton = selectJobButton
 
             Dim getDrawingButton As ControlDefinition
-            getDrawingButton = g_inventorApplication.CommandManager.ControlDefinitions.AddButtonDefinition("Select Drawing", "Quaderel:cmdSelectDrawing", CommandTypesEnum.kQueryOnlyCmdType, "{ef1f6ad1-0a8d-47ed-92a8-8f54a26f452d}", "Select a specific Drawing for the Active Inventor Document", "Select a specific Drawing for the Active Inventor Document", g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select48.ico", 0, 0), g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select32.ico", 0, 0))
+            getDrawingButton = If(_getDrawingButton, g_inventorApplication.CommandManager.ControlDefinitions.AddButtonDefinition("Select Drawing", "Quaderel:cmdSelectDrawing", CommandTypesEnum.kQueryOnlyCmdType, "{ef1f6ad1-0a8d-47ed-92a8-8f54a26f452d}", "Select a specific Drawing for the Active Inventor Document", "Select a specific Drawing for the Active Inventor Document", g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select48.ico", 0, 0), g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select32.ico", 0, 0)))
             panel.CommandControls.AddButton(getDrawingButton, True)
             _getDrawingButton = getDrawingButton
         End If
