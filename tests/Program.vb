@@ -3,7 +3,6 @@
 ' clicked. Message boxes and dialogs are answered by a timer, as a user would answer them.
 Imports System.IO
 Imports System.Threading
-Imports Microsoft.EntityFrameworkCore
 Imports TorviVel.TorviVel
 
 Module Program
@@ -16,6 +15,8 @@ Module Program
     Private _app As Inventor.Application
     Private _addIn As Object
     Private _docPath As String
+    ' The add-in opens the database beside its own assembly, whatever the working folder is.
+    Private ReadOnly _dbPath As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "BRILELOR.db")
 
     Private Const BomRows As String = "Row|1|3|Part
 RowProperty|Design Tracking Properties|Part Number|P-100
@@ -39,11 +40,9 @@ RowProperty|Design Tracking Properties|Part Number|GASKET
         Dim work = Path.Combine(Path.GetTempPath(), "torvivel-tests-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(work)
         Directory.SetCurrentDirectory(work)
-        Using db As New BRILELORDataModel
-            db.Database.ExecuteSqlRaw(File.ReadAllText(schema))
-            db.Database.ExecuteSqlRaw("INSERT INTO Jobs (Id, JobNoNumeric, JobName, CustomerName) VALUES ({0}, {1}, {2}, {3})", 1, 5001, "Pump house", "Acme")
-            db.Database.ExecuteSqlRaw("INSERT INTO Jobs (Id, JobNoNumeric, JobName, CustomerName) VALUES ({0}, {1}, {2}, {3})", 2, 5002, "Boiler room", "Brown Ltd")
-        End Using
+        File.Delete(_dbPath)
+        Scalar(File.ReadAllText(schema))
+        Scalar("INSERT INTO Jobs (Id, JobNoNumeric, JobName, CustomerName) VALUES (1, 5001, 'Pump house', 'Acme'), (2, 5002, 'Boiler room', 'Brown Ltd')")
         Dim timer As New System.Windows.Forms.Timer With {.Interval = 100}
         AddHandler timer.Tick, AddressOf AnswerForms
         timer.Start()
@@ -140,6 +139,20 @@ RowProperty|Design Tracking Properties|Part Number|GASKET
         WaitFor(Function() Ctl(summary, "lblDrawing").Text = "Drawing: D-100 - Pump skid B")
         Dim doc = File.ReadAllText(_docPath)
         Check("drawing stored on the document", doc.Contains("|DbDrawingNo|D-100") AndAlso doc.Contains("|DbDrawingName|Pump skid B") AndAlso Not doc.Contains("|DbDrawingId|0"))
+
+        ' With the database away the search fails and says so; once it is back, Search lists again.
+        Dim count = _messages.Count
+        File.Move(_dbPath, _dbPath & ".away")
+        Ctl(summary, "cmdSelectDrawing").PerformClick()
+        drawings = WaitForm("ViewDrawings")
+        File.Delete(_dbPath)
+        File.Move(_dbPath & ".away", _dbPath)
+        Check("a failed search is reported", drawings IsNot Nothing AndAlso _messages.Skip(count).Contains("BRILELOR"))
+        grid = CType(Ctl(drawings, "grdData"), DataGridView)
+        Ctl(drawings, "cmdSearch").PerformClick()
+        WaitFor(Function() grid.Rows.Count = 1)
+        Check("a later search lists the drawing", grid.Rows.Count = 1)
+        drawings.Close()
         summary.Close()
     End Sub
 
@@ -220,7 +233,7 @@ Property|User Defined Properties|DbDrawingId|77
     End Function
 
     Private Function Scalar(sql As String) As Object
-        Using connection As New Microsoft.Data.Sqlite.SqliteConnection("Data Source=BRILELOR.db")
+        Using connection As New Microsoft.Data.Sqlite.SqliteConnection("Data Source=" & _dbPath)
             connection.Open()
             Return New Microsoft.Data.Sqlite.SqliteCommand(sql, connection).ExecuteScalar()
         End Using

@@ -5,7 +5,7 @@
 -- Booleans are INTEGER 0/1; dates are TEXT as EF Core Sqlite writes them; decimals are TEXT, as
 -- EF Core Sqlite stores them, so no precision is lost. Every column read into a non-nullable
 -- property is NOT NULL with a default, so an insert may leave it out. Create with:
---   sqlite3 BRILELOR.db < BRILELOR.sql
+--   sqlite3 BRILELOR.db < BRILELOR.sql   (in the add-in's folder, where the build copies this file)
 
 CREATE TABLE Jobs (
     Id               INTEGER PRIMARY KEY AUTOINCREMENT,

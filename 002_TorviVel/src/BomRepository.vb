@@ -90,6 +90,7 @@ Partial Public Class BomRepository
             strUnits = GetBomValue(evBomRow, "Units")
             strDescription = GetBomValue(evBomRow, "Description")
             strSizeDn = GetBomValue(evBomRow, "Size/DN")
+            strSize = GetBomValue(evBomRow, "Size")
 
             Dim decUnitPrice As Decimal
             ' Unit price is always saved as zero.

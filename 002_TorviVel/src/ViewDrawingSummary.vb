@@ -75,6 +75,8 @@ Public Class ViewDrawingSummary
 
         Await FrmSelect.FillData(Me.SelectedJob.JobNoNumeric, DrawingPath)
         FrmSelect.ShowDialog(Me)
+        ' A form shown with ShowDialog is not disposed on close; its SelectedDrawing stays readable.
+        FrmSelect.Dispose()
 
         ' Closing the picker without a choice clears the whole view, the job included, not just
         ' the drawing.

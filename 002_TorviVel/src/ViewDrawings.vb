@@ -20,17 +20,23 @@ Public Class ViewDrawings
 
         If IsBusy Then Exit Function
         IsBusy = True
-        _jobNo = jobNo : _docPath = docPath
-        grdData.AutoGenerateColumns = False
-        Dim job = Await _repo.GetJobAsync(jobNo)
-        ' Shows the grid's current row count until the new search finishes.
-        lblCount.Text = grdData.Rows.Count
-        Dim drawings = (Await _repo.SearchDrawingsAsync(jobNo))
-        grdData.DataSource = drawings
-        lblCount.Text = drawings.Count
-        ' Headers resize to fit once the new data is bound.
-        grdData.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        IsBusy = False
+        Try
+            _jobNo = jobNo : _docPath = docPath
+            grdData.AutoGenerateColumns = False
+            Dim job = Await _repo.GetJobAsync(jobNo)
+            ' Shows the grid's current row count until the new search finishes.
+            lblCount.Text = grdData.Rows.Count
+            Dim drawings = (Await _repo.SearchDrawingsAsync(jobNo))
+            grdData.DataSource = drawings
+            lblCount.Text = drawings.Count
+            ' Headers resize to fit once the new data is bound.
+            grdData.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Catch ex As Exception
+            ShowMessage(ex.Message, BrilelorMsgBoxStyle.Exclamation)
+        Finally
+            ' A failed search is shown and ends the load too, so later loads still run.
+            IsBusy = False
+        End Try
     End Function
 
     Private Sub SelectDrawing()

@@ -12,9 +12,8 @@ Public Class BRILELORDataModel
     Inherits DbContext
 
     Protected Overrides Sub OnConfiguring(optionsBuilder As DbContextOptionsBuilder)
-        ' The path is relative, so SQLite resolves it against the process's current working
-        ' directory.
-        optionsBuilder.UseSqlite("Data Source=BRILELOR.db")
+        ' The file lies beside the add-in's assembly, whatever the host's working directory is.
+        optionsBuilder.UseSqlite("Data Source=" & IO.Path.Combine(IO.Path.GetDirectoryName(GetType(BRILELORDataModel).Assembly.Location), "BRILELOR.db"))
     End Sub
 
     Protected Overrides Sub OnModelCreating(modelBuilder As ModelBuilder)
