@@ -84,7 +84,6 @@ Public Class BomRepository
         Try
             Dim searchHandle As String
             Dim tagNo As String = String.Empty
-            Dim count As Integer = rws.Count
             For n = 1 To rws.Count
 
                 Dim row = rws.Item(n)
@@ -165,14 +164,13 @@ Public Class BomRepository
                 End If
                 ' Zero quantity is rejected.
                 If unitq = 0 Then Throw New Exception("Invalid Unit Qty. Must not be Zero")
-                Dim interval = qty / unitq
 
                 Dim unitType = vals.GetFromStringArray(1)
 
                 If unitType = "in" Then
                     ' For example, 120 in gives 3.048, which is stored as 3.0 m, and 2550 mm gives
                     ' 2.55, which rounds to 2.6 m.
-                    qty = Decimal.Round(CDbl(qty) * 25.4 / 1000, 1, MidpointRounding.AwayFromZero) 'Add to Bom in meters
+                    qty = Decimal.Round(qty * 25.4 / 1000, 1, MidpointRounding.AwayFromZero) 'Add to Bom in meters
                     unitType = "m"
                 ElseIf unitType = "mm" Then
                     qty = Decimal.Round(qty / 1000, 1, MidpointRounding.AwayFromZero)

@@ -17,7 +17,7 @@ Public Module Globals
             Dim t As Type = GetType(StandardAddInServer)
             Dim objs() As Object = t.GetCustomAttributes(GetType(System.Runtime.InteropServices.GuidAttribute), False)
             Dim aGUID As System.Runtime.InteropServices.GuidAttribute = CType(objs(0), System.Runtime.InteropServices.GuidAttribute)
-            strReturn = "{" + aGUID.Value.ToString() + "}"
+            strReturn = "{" + aGUID.Value + "}"
         Catch
         End Try
         Return strReturn

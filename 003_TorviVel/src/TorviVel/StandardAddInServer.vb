@@ -41,7 +41,7 @@ Public Class StandardAddInServer
         m_uiEvents = g_inventorApplication.UserInterfaceManager.UserInterfaceEvents
 
         ' Get the path to the DLL.
-        Dim pathDII As String = System.Reflection.Assembly.GetExecutingAssembly.Location()
+        Dim pathDll As String = System.Reflection.Assembly.GetExecutingAssembly.Location()
 
         ' This section of code creates the button, places it on the ribbon and associates an event with it.
         ' First, get the User Interface Manager object.
@@ -81,14 +81,14 @@ Public Class StandardAddInServer
 
             ' Get the first panel which is where we'll put the buttons.
             Dim panel As RibbonPanel
-            panel = tabBRILELOR.RibbonPanels.Add("BRILELOR", "BRILELOR", $"Custom BRILELOR", False)
+            panel = tabBRILELOR.RibbonPanels.Add("BRILELOR", "BRILELOR", "Custom BRILELOR", False)
 
             Dim selectJobButton As ControlDefinition
             ' Each icon path is the DLL's own location with ":Resources\addin\..." appended; for
             ' example, a DLL at C:\AddIns\Addin.dll gives
             ' C:\AddIns\Addin.dll:Resources\addin\brilelor_select48.ico, so the icons follow
             ' wherever the assembly was loaded from.
-            selectJobButton = g_inventorApplication.CommandManager.ControlDefinitions.AddButtonDefinition("Select Job", "Quaderel:cmdJobDetails", CommandTypesEnum.kQueryOnlyCmdType, "{d35214ea-fcd9-4b6c-bf24-04e8ce8c1343}", "Select a specific Job for the Active Inventor Document", "Select a specific Job for the Active Inventor Document", g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select48.ico", 0, 0), g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select32.ico", 0, 0))
+            selectJobButton = g_inventorApplication.CommandManager.ControlDefinitions.AddButtonDefinition("Select Job", "Quaderel:cmdJobDetails", CommandTypesEnum.kQueryOnlyCmdType, "{d35214ea-fcd9-4b6c-bf24-04e8ce8c1343}", "Select a specific Job for the Active Inventor Document", "Select a specific Job for the Active Inventor Document", g_inventorApplication.FileOptions.GetIcon(pathDll & ":Resources\addin\brilelor_select48.ico", 0, 0), g_inventorApplication.FileOptions.GetIcon(pathDll & ":Resources\addin\brilelor_select32.ico", 0, 0))
             ' Passing True asks the panel to show this button with its large icon.
             panel.CommandControls.AddButton(selectJobButton, True)
             _selectJobButton = selectJobButton
@@ -96,7 +96,7 @@ Public Class StandardAddInServer
             Dim getDrawingButton As ControlDefinition
             ' Built the same way as Select Job and with the same two icons; only the display name,
             ' internal name, client GUID and texts differ.
-            getDrawingButton = g_inventorApplication.CommandManager.ControlDefinitions.AddButtonDefinition("Select Drawing", "Quaderel:cmdSelectDrawing", CommandTypesEnum.kQueryOnlyCmdType, "{ef1f6ad1-0a8d-47ed-92a8-8f54a26f452d}", "Select a specific Drawing for the Active Inventor Document", "Select a specific Drawing for the Active Inventor Document", g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select48.ico", 0, 0), g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select32.ico", 0, 0))
+            getDrawingButton = g_inventorApplication.CommandManager.ControlDefinitions.AddButtonDefinition("Select Drawing", "Quaderel:cmdSelectDrawing", CommandTypesEnum.kQueryOnlyCmdType, "{ef1f6ad1-0a8d-47ed-92a8-8f54a26f452d}", "Select a specific Drawing for the Active Inventor Document", "Select a specific Drawing for the Active Inventor Document", g_inventorApplication.FileOptions.GetIcon(pathDll & ":Resources\addin\brilelor_select48.ico", 0, 0), g_inventorApplication.FileOptions.GetIcon(pathDll & ":Resources\addin\brilelor_select32.ico", 0, 0))
             panel.CommandControls.AddButton(getDrawingButton, True)
             _getDrawingButton = getDrawingButton
         End If
@@ -162,7 +162,7 @@ Public Class StandardAddInServer
 
     Private Sub m_uiEvents_OnResetRibbonInterface(Context As NameValueMap) Handles m_uiEvents.OnResetRibbonInterface
         ' Get the path to the DLL.
-        Dim pathDII As String = System.Reflection.Assembly.GetExecutingAssembly.Location()
+        Dim pathDll As String = System.Reflection.Assembly.GetExecutingAssembly.Location()
 
         ' This section of code creates the button, places it on the ribbon and associates an event with it.
         ' First, get the User Interface Manager object.
@@ -200,17 +200,17 @@ Public Class StandardAddInServer
 
             ' Get the first panel which is where we'll put the buttons.
             Dim panel As RibbonPanel
-            panel = tabBRILELOR.RibbonPanels.Add("BRILELOR", "BRILELOR", $"Custom BRILELOR", False)
+            panel = tabBRILELOR.RibbonPanels.Add("BRILELOR", "BRILELOR", "Custom BRILELOR", False)
 
             ' A reset removes the tab but keeps the button definitions made before it, and adding a
             ' definition whose internal name exists throws, so those definitions are reused.
             Dim selectJobButton As ControlDefinition
-            selectJobButton = If(_selectJobButton, g_inventorApplication.CommandManager.ControlDefinitions.AddButtonDefinition("Select Job", "Quaderel:cmdJobDetails", CommandTypesEnum.kQueryOnlyCmdType, "{d35214ea-fcd9-4b6c-bf24-04e8ce8c1343}", "Select a specific Job for the Active Inventor Document", "Select a specific Job for the Active Inventor Document", g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select48.ico", 0, 0), g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select32.ico", 0, 0)))
+            selectJobButton = If(_selectJobButton, g_inventorApplication.CommandManager.ControlDefinitions.AddButtonDefinition("Select Job", "Quaderel:cmdJobDetails", CommandTypesEnum.kQueryOnlyCmdType, "{d35214ea-fcd9-4b6c-bf24-04e8ce8c1343}", "Select a specific Job for the Active Inventor Document", "Select a specific Job for the Active Inventor Document", g_inventorApplication.FileOptions.GetIcon(pathDll & ":Resources\addin\brilelor_select48.ico", 0, 0), g_inventorApplication.FileOptions.GetIcon(pathDll & ":Resources\addin\brilelor_select32.ico", 0, 0)))
             panel.CommandControls.AddButton(selectJobButton, True)
             _selectJobButton = selectJobButton
 
             Dim getDrawingButton As ControlDefinition
-            getDrawingButton = If(_getDrawingButton, g_inventorApplication.CommandManager.ControlDefinitions.AddButtonDefinition("Select Drawing", "Quaderel:cmdSelectDrawing", CommandTypesEnum.kQueryOnlyCmdType, "{ef1f6ad1-0a8d-47ed-92a8-8f54a26f452d}", "Select a specific Drawing for the Active Inventor Document", "Select a specific Drawing for the Active Inventor Document", g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select48.ico", 0, 0), g_inventorApplication.FileOptions.GetIcon(pathDII & ":Resources\addin\brilelor_select32.ico", 0, 0)))
+            getDrawingButton = If(_getDrawingButton, g_inventorApplication.CommandManager.ControlDefinitions.AddButtonDefinition("Select Drawing", "Quaderel:cmdSelectDrawing", CommandTypesEnum.kQueryOnlyCmdType, "{ef1f6ad1-0a8d-47ed-92a8-8f54a26f452d}", "Select a specific Drawing for the Active Inventor Document", "Select a specific Drawing for the Active Inventor Document", g_inventorApplication.FileOptions.GetIcon(pathDll & ":Resources\addin\brilelor_select48.ico", 0, 0), g_inventorApplication.FileOptions.GetIcon(pathDll & ":Resources\addin\brilelor_select32.ico", 0, 0)))
             panel.CommandControls.AddButton(getDrawingButton, True)
             _getDrawingButton = getDrawingButton
         End If
