@@ -33,7 +33,7 @@ Friend Module FormExtensions
         If qty = 0 Then
             lbl.Text = "No Records Found"
         ElseIf qty = 1 Then
-            lbl.Text = "1 " + "Record Found."
+            lbl.Text = "1 Record Found."
         Else
             lbl.Text = qty.ToString + " Records Found."
         End If

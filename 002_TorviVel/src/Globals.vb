@@ -20,15 +20,15 @@ Public Module Globals
     'acquired via reflection.
     Public Function AddInClientID() As String
         Try
-            Dim Tas As System.Reflection.AssemblyTitleAttribute
-            Tas = CType(System.Attribute.GetCustomAttribute(GetType(Globals).Assembly, _
+            Dim titleAttribute As System.Reflection.AssemblyTitleAttribute
+            titleAttribute = CType(System.Attribute.GetCustomAttribute(GetType(Globals).Assembly, _
                                 GetType(System.Reflection.AssemblyTitleAttribute)), _
                                 System.Reflection.AssemblyTitleAttribute)
 
             ' The title is wrapped in braces, so a title of Abc gives {Abc}; if the attribute is
             ' missing, reading Title throws, the catch swallows it and the function returns
             ' Nothing.
-            Return "{" + Tas.Title + "}"
+            Return "{" + titleAttribute.Title + "}"
         Catch 'Eat the exception
         End Try
 

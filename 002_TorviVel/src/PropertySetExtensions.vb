@@ -34,20 +34,16 @@ Friend Module PropertySetExtensions
 
     <Extension()>
     Public Function GetChildRows(rw As BOMRow) As BOMRowsEnumerator
-        Dim rws As BOMRowsEnumerator = rw.ChildRows
-        Return rws
+        Return rw.ChildRows
     End Function
 
     <Extension>
     Public Function AddProperty(compDef As ComponentDefinition, area As String, code As String, value As String) As Boolean
-        Dim props = compDef.Document.PropertySets
         Dim propSet As PropertySet = GetPropertySet(compDef.Document, area)
-        Dim property1 As [Property]
 
         ' The property must already exist in the set, because nothing here catches a failed lookup
         ' and the exception reaches the caller.
-        property1 = propSet(code)
-        property1.Value = value
+        propSet(code).Value = value
         Return True
     End Function
 
@@ -64,7 +60,6 @@ Friend Module PropertySetExtensions
     Public Function AddProperty(props As Inventor.PropertySets, area As String, code As String, value As String) As Boolean
 
         Dim propSet As PropertySet
-        Dim property1 As [Property]
 
         Try
             propSet = props.Item(area)
@@ -81,7 +76,7 @@ Friend Module PropertySetExtensions
         Catch
             ' A missing property is added with its value, and False tells the caller it was new
             ' rather than updated.
-            property1 = propSet.Add(value, code)
+            propSet.Add(value, code)
             Return False
         End Try
 

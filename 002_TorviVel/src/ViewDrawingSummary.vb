@@ -1,6 +1,6 @@
 ' Shows one chosen drawing of a job with its parts in a grid and a parts count, and exports that
 ' grid to a spreadsheet. FillData checks that SelectedJob and SelectedDrawing are set, resets the
-' grid and labels, fills the header labels, awaits LoadGridData with the drawing's Guid, then
+' grid and labels, fills the header labels, awaits LoadGridData with the drawing's id, then
 ' shows the row count. The select-job button opens a drawing picker as a modal dialog: a picked
 ' drawing replaces SelectedDrawing and triggers a refill, while no pick clears the job, drawing,
 ' grid and labels. The handlers that check IsBusy return at once while it is set.
@@ -14,9 +14,6 @@ Public Class ViewDrawingSummary
     ''' count has been shown.
     ''' </summary>
     Public Async Function FillData() As Task(Of Boolean)
-        Dim Rp As New BomRepository
-        Dim Result As Boolean = True
-
         If Me.SelectedJob Is Nothing Then
             ShowMessage("No Job Selected", BrilelorMsgBoxStyle.Exclamation)
             Return False
@@ -46,7 +43,7 @@ Public Class ViewDrawingSummary
         ' The count is read from the grid after loading, so it matches the rows on screen; 12 rows
         ' give "Parts Count : 12".
         Me.lblCount.Text = String.Format("Parts Count : {0}", grdData.Rows.Count)
-        Return Result
+        Return True
 
     End Function
     ''' <summary>
@@ -55,9 +52,9 @@ Public Class ViewDrawingSummary
     Public Async Function AddEditDrawing(context As Inventor.NameValueMap) As Task(Of Boolean)
         Return Await FillData()
     End Function
-    Private Async Function LoadGridData(DrawingGuid As String) As Task
+    Private Async Function LoadGridData(drawingId As Integer) As Task
         Dim Rp As New BomRepository
-        Dim DrawingParts = Await Rp.GetDrawingPartsList(DrawingGuid)
+        Dim DrawingParts = Await Rp.GetDrawingPartsList(drawingId)
     End Function
 
     Private Sub cmdClose_Click(sender As Object, e As EventArgs) Handles cmdClose.Click
@@ -110,7 +107,6 @@ Public Class ViewDrawingSummary
         If Me.IsBusy Then Exit Sub
 
         Dim rp As New BomRepository
-        Dim bResult As Boolean = False
 
         ' An empty grid is refused before the repository is called, since the export works from
         ' the grid's rows and the job number.

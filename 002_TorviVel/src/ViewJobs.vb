@@ -19,7 +19,7 @@ Public Class ViewJobs
         Dim repo As IDataRepository
         Dim lstJobs As List(Of AddinSearchJobResult)
         repo = New DataRepository
-        lstJobs = Await repo.SearchJobsAsync(txtJobNo.Text.ToString, txtJobName.Text.ToString, txtCustomerName.Text.ToString)
+        lstJobs = Await repo.SearchJobsAsync(txtJobNo.Text, txtJobName.Text, txtCustomerName.Text)
         grdData.DataSource = lstJobs
         lblCount.CountLabel(lstJobs.Count)
     End Function
@@ -40,10 +40,10 @@ Public Class ViewJobs
         If grdData.CurrentRow Is Nothing Then Exit Sub
         Dim rwIndex As Integer
         rwIndex = grdData.CurrentRow.Index
-        Dim drgSelectedDrawing As AddinSearchJobResult
+        Dim selectedJob As AddinSearchJobResult
 
-        drgSelectedDrawing = grdData.Rows.Item(rwIndex).DataBoundItem()
-        SelectedItem = drgSelectedDrawing
+        selectedJob = grdData.Rows.Item(rwIndex).DataBoundItem()
+        SelectedItem = selectedJob
         Me.CloseYes()
     End Sub
 

@@ -65,7 +65,7 @@ Public Class StandardAddInServer
         Dim summary As New ViewDrawingSummary
         ' As an Async Sub, the handler returns to Inventor at the first incomplete Await. An
         ' exception after that point goes to the synchronization context, not back to Inventor.
-        Dim result As Boolean = Await summary.AddEditDrawing(context)
+        Await summary.AddEditDrawing(context)
 
     End Sub
 
