@@ -26,5 +26,5 @@ Partial Class ViewDrawings
     Friend WithEvents cmdSelectDrawing As Button
     Friend WithEvents JobNoNumeric As DataGridViewTextBoxColumn
     Friend WithEvents DrawingNo As DataGridViewTextBoxColumn
-    Friend WithEvents JobName As DataGridViewTextBoxColumn
+    Friend WithEvents DrawingName As DataGridViewTextBoxColumn
 End Class

@@ -28,7 +28,7 @@ Partial Class ViewDrawings
         Me.cmdClose = New System.Windows.Forms.Button()
         Me.JobNoNumeric = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.DrawingNo = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.JobName = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.DrawingName = New System.Windows.Forms.DataGridViewTextBoxColumn()
         '
         'GroupBox1
         '
@@ -69,11 +69,11 @@ Partial Class ViewDrawings
         Me.DrawingNo.DataPropertyName = "DrawingNo"
         Me.DrawingNo.HeaderText = "Drawing No"
         Me.DrawingNo.Name = "DrawingNo"
-        Me.JobName.DataPropertyName = "DrawingName"
-        Me.JobName.HeaderText = "Drawing Name"
-        Me.JobName.Name = "JobName"
-        Me.JobName.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
-        Me.grdData.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.JobNoNumeric, Me.DrawingNo, Me.JobName})
+        Me.DrawingName.DataPropertyName = "DrawingName"
+        Me.DrawingName.HeaderText = "Drawing Name"
+        Me.DrawingName.Name = "DrawingName"
+        Me.DrawingName.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.grdData.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.JobNoNumeric, Me.DrawingNo, Me.DrawingName})
         Me.grdData.Dock = System.Windows.Forms.DockStyle.Fill
         Me.grdData.Name = "grdData"
         Me.grdData.ReadOnly = True
@@ -100,5 +100,5 @@ Partial Class ViewDrawings
     Friend WithEvents cmdSelectDrawing As Button
     Friend WithEvents JobNoNumeric As DataGridViewTextBoxColumn
     Friend WithEvents DrawingNo As DataGridViewTextBoxColumn
-    Friend WithEvents JobName As DataGridViewTextBoxColumn
+    Friend WithEvents DrawingName As DataGridViewTextBoxColumn
 End Class
