@@ -13,7 +13,7 @@ Public Class BRILELORDataModel
 
         ' Trusted_Connection=True signs in as the Windows account running Inventor, so the string
         ' carries no user name or password.
-        Dim connectionString As String = $"Server=sqlserver.example,49170;Database=brilelor;Trusted_Connection=True;TrustServerCertificate=True;"
+        Dim connectionString As String = "Server=sqlserver.example,49170;Database=brilelor;Trusted_Connection=True;TrustServerCertificate=True;"
 
 
         ' CommandTimeout takes seconds: TimeSpan.FromMinutes(5).TotalSeconds is 300.0 and CInt
