@@ -8,38 +8,14 @@ Public Class BrilelorDrawingRepository
     Public Function LoadData() As Boolean
         Try
             'Read Job data
-            Dim jobIdText = CurrentDocument.PropertySets.GetProperty(CustomFieldCategory, JobIdProperty, "0")
-            ' GetProperty adds a missing property and returns "0", so this branch runs only when
-            ' the stored text is empty.
-            If String.IsNullOrEmpty(jobIdText) Then
-                CurrentDocument.PropertySets.AddProperty(CustomFieldCategory, JobIdProperty, "0")
-                JobId = 0
-            Else
-                ' CInt throws on non-numeric text, which jumps to Catch and leaves every later
-                ' field unread.
-                JobId = CInt(jobIdText)
-            End If
-
-            ' An empty job number is read as 0; other text must be numeric, or loading stops here.
-            Dim jobNoText = CurrentDocument.PropertySets.GetProperty(CustomFieldCategory, JobNoProperty, "0")
-            If String.IsNullOrEmpty(jobNoText) Then
-                CurrentDocument.PropertySets.AddProperty(CustomFieldCategory, JobNoProperty, "0")
-                JobNo = 0
-            Else
-                JobNo = CInt(jobNoText)
-            End If
+            JobId = GetNumberProperty(JobIdProperty)
+            JobNo = GetNumberProperty(JobNoProperty)
 
             JobName = CurrentDocument.PropertySets.GetProperty(CustomFieldCategory, JobNameProperty, "[No Job Set]")
             If String.IsNullOrEmpty(JobName) Then CurrentDocument.PropertySets.AddProperty(CustomFieldCategory, JobNameProperty, "[No Job Set]")
 
             'Read Drawing data
-            Dim drawingIdText = CurrentDocument.PropertySets.GetProperty(CustomFieldCategory, DrawingIdProperty, "0")
-            If String.IsNullOrEmpty(drawingIdText) Then
-                CurrentDocument.PropertySets.AddProperty(CustomFieldCategory, DrawingIdProperty, "0")
-                DrawingId = 0
-            Else
-                DrawingId = CInt(drawingIdText)
-            End If
+            DrawingId = GetNumberProperty(DrawingIdProperty)
 
             DrawingNo = CurrentDocument.PropertySets.GetProperty(CustomFieldCategory, DrawingNoProperty, "0")
             If String.IsNullOrEmpty(DrawingNo) Then CurrentDocument.PropertySets.AddProperty(CustomFieldCategory, DrawingNoProperty, "0")
@@ -54,6 +30,22 @@ Public Class BrilelorDrawingRepository
             MessageBox.Show(ex.Message, "Error retrieving Inventor Property Set", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return False
+    End Function
+
+    ''' <summary>
+    ''' Reads a numeric Db property of CurrentDocument; an empty one is set to "0" and read as 0.
+    ''' </summary>
+    Private Function GetNumberProperty(propertyName As String) As Integer
+        Dim text = CurrentDocument.PropertySets.GetProperty(CustomFieldCategory, propertyName, "0")
+        ' GetProperty adds a missing property and returns "0", so this branch runs only when
+        ' the stored text is empty.
+        If String.IsNullOrEmpty(text) Then
+            CurrentDocument.PropertySets.AddProperty(CustomFieldCategory, propertyName, "0")
+            Return 0
+        End If
+        ' CInt throws on non-numeric text, which jumps to LoadData's Catch and leaves every later
+        ' field unread.
+        Return CInt(text)
     End Function
 
     ''' <summary>
